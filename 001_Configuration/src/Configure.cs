@@ -9,7 +9,7 @@ using System.Runtime.CompilerServices;
 using System.Text;
 using System.IO;
 using Microsoft.Win32;
-using Configuration.Documents.Configuration;
+using RalmeNix.Documents.Configuration;
 using Configuration.Documents.Connections;
 
 namespace Configuration
