@@ -35,6 +35,8 @@ Public Class CompanySQLDatabaseControl
             lstServers.Text = lblServerName.Text
             txtUserName.Text = lblUserName.Text
             txtPassword.Text = DatabaseFunctions.GetPassword(Company.ConnectionString)
+            ' The databases are listed once the server and the login are in their boxes.
+            PopulateDatabases()
             lblCompany.Text = "(" & Company.Division & ") " & Company.Name
             lstDatabases.Text = lblDatabase.Text
 
@@ -85,11 +87,11 @@ Public Class CompanySQLDatabaseControl
                 SQLServer = New SQLDMO.Application
                 Dim SQLServers As SQLDMO.NameList = SQLServer.ListAvailableSQLServers()
                 Dim ix As Integer
+                lstServers.Items.Clear()
                 ' SQL-DMO collections start at 1.
                 For ix = 1 To SQLServers.Count
                     lstServers.Items.Add(SQLServers.Item(ix))
                 Next
-                PopulateDatabases()
             Catch ex As Exception
                 ' Failing to list servers is shown in the panel rather than thrown, so the panel
                 ' still opens.
