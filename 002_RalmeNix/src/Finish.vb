@@ -27,7 +27,7 @@ Public Class Finish
 
             lblTestPELNOTORGateway.Visible = True
             Select Case Configuration.Port
-                Case "80", "443"
+                Case "80", "443", ""
                     lblTestPELNOTORGateway.Text = "IP Address: " & Configuration.IPAddress
                 Case Else
                     lblTestPELNOTORGateway.Text = "IP Address: " & Configuration.IPAddress & ":" & Configuration.Port
@@ -44,8 +44,9 @@ Public Class Finish
     Private Sub btnTestConnection_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTestConnection.Click
         Try
             ' This uses the same port rule as Open, so the checked address matches the shown one.
+            ' Save stores ports 80 and 443 as an empty port.
             Select Case Configuration.Port
-                Case "80", "443"
+                Case "80", "443", ""
                     Start("iexplore", GatewayPortalURL() & "/info/connectioncheck/?ip=" & _
                           Configuration.IPAddress & "&dir=" & _
                           Configuration.VirtualDirectory & "&secure=" & _

@@ -9,7 +9,9 @@ Imports Microsoft.Win32
 <Collection("Wizard")>
 Public Class PublisherTests
 
-    Friend Const SUB_KEY As String = "Software\ValvaTia\Gateway Service"
+    ' Spelt as the wizard spells it: Mono's registry keeps the values of each spelling of a path
+    ' apart, so the tests write through the one that the wizard reads.
+    Friend Const SUB_KEY As String = "Software\\ValvaTia\\Gateway Service"
 
     Friend Shared Function FreePort() As Integer
         Dim Listener As New TcpListener(IPAddress.Loopback, 0)
@@ -22,6 +24,7 @@ Public Class PublisherTests
     Public Sub AnUnreachableServiceGetsTheReportWrittenToATemporaryFileAndTheExceptionIsThrownAgain()
         Dim Key As RegistryKey = Registry.CurrentUser.CreateSubKey(SUB_KEY)
         Key.SetValue("Exception", "http://127.0.0.1:" & FreePort() & "/Notifyservice.asmx")
+        Key.Close()
         Dim Mark As String = Guid.NewGuid().ToString()
         Dim Report As New BCException("Failure " & Mark, New InvalidOperationException("inner cause"))
         Dim Started As DateTime = DateTime.Now.AddSeconds(-1)
