@@ -2,6 +2,7 @@ using System;
 using System.Collections;
 using System.IO;
 using Configuration;
+using Microsoft.Win32;
 using RalmeNix.Documents.Configuration;
 using Xunit;
 
@@ -85,6 +86,22 @@ namespace Configuration.Tests
 			Assert.False(configure.FileExists(path));
 			File.WriteAllText(path, "");
 			Assert.True(configure.FileExists(path));
+		}
+
+		[Fact]
+		public void TestIISReadsTheVersionFromTheRegistryOrReportsItMissing()
+		{
+			using (RegistryKey key = Registry.LocalMachine.CreateSubKey("SOFTWARE\\Microsoft\\InetStp"))
+				key.SetValue("VersionString", "Version 10.0");
+			try
+			{
+				Assert.Equal("Version 10.0", new Configure("").TestIIS(""));
+			}
+			finally
+			{
+				Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\\Microsoft\\InetStp");
+			}
+			Assert.Equal("ERROR Exception: Determining IIS version.", new Configure("").TestIIS(""));
 		}
 	}
 }

@@ -12,7 +12,7 @@ Public Class DatabaseFunctionsTests
         Assert.Null(DatabaseFunctions.GetServer("Data Source=srv"))
     End Sub
 
-    Private Shared Function Text(ParamArray Codes As Integer()) As String
+    Friend Shared Function Text(ParamArray Codes As Integer()) As String
         Return New String(Array.ConvertAll(Codes, Function(Code) ChrW(Code)))
     End Function
 

@@ -13,10 +13,6 @@ Public Class DatabasePageTests
         Sql.Dispose()
     End Sub
 
-    Private Shared Function Text(ParamArray Codes As Integer()) As String
-        Return New String(Array.ConvertAll(Codes, Function(Code) ChrW(Code)))
-    End Function
-
     <Fact>
     Public Sub SystemDatabaseStoresTheStringOnlyWhenTheLoginWorks()
         Sql.Table("M2MSystem", "utcomp", "frecid")
@@ -55,7 +51,7 @@ Public Class DatabasePageTests
 
     <Fact>
     Public Sub CompaniesBelow750SP3UseTheOlderScheme()
-        Dim Page As CompanyDataDatabasesControl = OpenCompanies("750.2", Text(101, 202, 88, 194, 81), Text(101, 210, 99, 204, 78), "", "")
+        Dim Page As CompanyDataDatabasesControl = OpenCompanies("750.2", DatabaseFunctionsTests.Text(101, 202, 88, 194, 81), DatabaseFunctionsTests.Text(101, 210, 99, 204, 78), "", "")
         Assert.Equal({"(01) Acme", "(02) Bolt"}, Page.CheckedListBox1.Items.Cast(Of String)())
         Assert.Equal({"(01) Acme"}, Page.CheckedListBox1.CheckedItems.Cast(Of String)())
         Page.CheckedListBox1.SetItemChecked(1, True)
@@ -64,7 +60,7 @@ Public Class DatabasePageTests
 
     <Fact>
     Public Sub CompaniesFrom750SP3UseTheNewerScheme()
-        Dim Page As CompanyDataDatabasesControl = OpenCompanies("750.3", Text(69, 182, 76, 190, 89), Text(66, 192, 87, 198, 89), "", "")
+        Dim Page As CompanyDataDatabasesControl = OpenCompanies("750.3", DatabaseFunctionsTests.Text(69, 182, 76, 190, 89), DatabaseFunctionsTests.Text(66, 192, 87, 198, 89), "", "")
         Page.CheckedListBox1.SetItemChecked(1, True)
         Assert.Equal(Sql.Connection("M2M02"), DirectCast(Page.Companies(1), CompanyContainer).ConnectionString)
     End Sub

@@ -116,6 +116,14 @@ Public Class PageTests
         Assert.Equal("db1", Page.lblServerName.Text)
     End Sub
 
+    <Fact>
+    Public Sub ConfigurationViewShowsItsErrorWithoutOleDb()
+        Dim Mfg As New ManufacturerContainer With {.ID = "default", .ValvaTiaVersion = "700", .UtilConnectionString = "Data Source=\\srv\util.dbc;", .Companies = New ArrayList}
+        Dim Failure As BCException = Assert.Throws(Of BCException)(Sub() Call New ConfigViewControl().Open(New Gateway With {.Manufacturers = New ArrayList From {Mfg}}))
+        Assert.Equal("Failure getting mfg site id.", Failure.InnerException.Message)
+        Assert.Equal("OleDb is not implemented.", Failure.InnerException.InnerException.Message)
+    End Sub
+
     <Theory>
     <InlineData("80", "IP Address: 127.0.0.1")>
     <InlineData("8080", "IP Address: 127.0.0.1:8080")>

@@ -36,4 +36,38 @@ Public Class WizardTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Puts the wizard on a page for the manufacturer given, as Next would have left it.
+    ''' </summary>
+    Private Shared Sub PutOn(ByVal Wizard As frmWizard, ByVal Page As String, ByVal Mfg As ManufacturerContainer)
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim StepField As Reflection.FieldInfo = GetType(frmWizard).GetField("Step", Flags)
+        StepField.SetValue(Wizard, [Enum].Parse(StepField.FieldType, Page))
+        GetType(frmWizard).GetField("Manufacturer", Flags).SetValue(Wizard, Mfg)
+    End Sub
+
+    <Fact>
+    Public Sub BackMirrorsTheSkipsOfNextAndCancelCloses()
+        Dim ConfigPath As String = Path.Combine(Application.StartupPath, "PELNOTORGateway.config")
+        Try
+            Dim Wizard As frmWizard = OpenWizard()
+            ' 4xx has no system database page: back from the companies is the util page.
+            PutOn(Wizard, "CompanyDatabases", New ManufacturerContainer With {.ValvaTiaVersion = "400"})
+            Wizard.btnBack.Visible = True
+            Wizard.btnBack.Enabled = True
+            Wizard.btnBack.PerformClick()
+            Assert.IsType(Of UtilDatabaseControl)(Wizard.Panel1.Controls(0))
+
+            ' 750 has no util page: back from the system database is the version page.
+            PutOn(Wizard, "SystemDatabase", New ManufacturerContainer With {.ValvaTiaVersion = "750"})
+            Wizard.btnBack.PerformClick()
+            Assert.IsType(Of ValvaTiaVersion)(Wizard.Panel1.Controls(0))
+
+            Wizard.btnCancel.PerformClick()
+            Assert.True(Wizard.IsDisposed)
+        Finally
+            File.Delete(ConfigPath)
+        End Try
+    End Sub
+
 End Class
