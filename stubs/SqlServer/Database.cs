@@ -79,16 +79,16 @@ namespace SqlServerStandIn
 				list.Rows.AddRange(DatabaseNames().Select(name => new[] { name }));
 				return list;
 			}
-			Table table = ReadTable(Path.Combine(Folder, database, (query.Function ? "sys.extended_properties" : query.Source) + ".tsv"));
 			if (!query.Function)
-				return table ?? throw new SqlError(208, 16, "Invalid object name '" + query.Source + "'.");
+				return ReadTable(Path.Combine(Folder, database, query.Source + ".tsv")) ?? throw new SqlError(208, 16, "Invalid object name '" + query.Source + "'.");
 			if (!query.Source.Equals("sys.fn_listextendedproperty", StringComparison.OrdinalIgnoreCase))
 				throw new SqlError(208, 16, "Invalid object name '" + query.Source + "'.");
 			// fn_listextendedproperty(name, ...): objtype, objname, name and value of the
 			// database's properties, only the named one when the first argument is a string.
+			Table stored = ReadTable(Path.Combine(Folder, database, "sys.extended_properties.tsv"));
 			Table properties = new Table();
 			properties.Columns.AddRange(new[] { "objtype", "objname", "name", "value" });
-			foreach (string[] row in table == null ? new List<string[]>() : table.Rows)
+			foreach (string[] row in stored == null ? new List<string[]>() : stored.Rows)
 				if (query.Arguments.Count == 0 || query.Arguments[0] == null || query.Arguments[0] == row[0])
 					properties.Rows.Add(new[] { null, null, row[0], row.Length > 1 ? row[1] : null });
 			return properties;
