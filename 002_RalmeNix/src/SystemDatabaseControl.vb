@@ -32,7 +32,6 @@ Public Class SystemDatabaseControl
             txtDatabase.Text = DatabaseFunctions.GetDatabase(Connection)
             txtUserName.Text = DatabaseFunctions.GetUserName(Connection)
             txtPassword.Text = DatabaseFunctions.GetPassword(Connection)
-            lblValidationSummary.Text = ""
         Catch ex As Exception
             Throw New BCException("Failure opening User Ctrl.", ex)
         End Try

@@ -14,21 +14,32 @@ Public Class DatabasePageTests
     End Sub
 
     <Fact>
-    Public Sub SystemDatabaseStoresTheStringOnlyWhenTheLoginWorks()
+    Public Sub NextThroughTheSystemDatabaseKeepsTheLoginFailureOnScreenAndStoresTheStringOnlyWhenItWorks()
         Sql.Table("M2MSystem", "utcomp", "frecid")
-        Dim Mfg As New ManufacturerContainer With {.SystemConnectionString = Sql.Connection("M2MSystem", "wrong")}
-        Dim Page As New SystemDatabaseControl
-        Page.Open(Mfg)
-        Assert.Equal(Sql.Address, Page.txtServer.Text)
-        Assert.Equal("wrong", Page.txtPassword.Text)
+        Dim Mfg As New ManufacturerContainer With {.ValvaTiaVersion = "751", .SystemConnectionString = Sql.Connection("M2MSystem", "wrong"), .Companies = New ArrayList}
+        Dim Wizard As New frmWizard
+        Try
+            Wizard.Show()
+            WizardTests.PutOn(Wizard, "ValvaTiaVersion", Mfg)
+            GetType(frmWizard).GetMethod("ShowPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Wizard, Nothing)
+            Wizard.btnNext.PerformClick()
+            Dim Page As SystemDatabaseControl = DirectCast(Wizard.Panel1.Controls(0), SystemDatabaseControl)
+            Assert.Equal("wrong", Page.txtPassword.Text)
 
-        Assert.False(Page.Validate())
-        Assert.Contains("Login failed for user 'Admin'.", Page.lblValidationSummary.Text)
-        Assert.Equal(Sql.Connection("M2MSystem", "wrong"), Mfg.SystemConnectionString)
+            Wizard.btnNext.PerformClick()
+            Assert.Same(Page, Wizard.Panel1.Controls(0))
+            Assert.Contains("Login failed for user 'Admin'.", Page.lblValidationSummary.Text)
+            Assert.Equal(Sql.Connection("M2MSystem", "wrong"), Mfg.SystemConnectionString)
 
-        Page.txtPassword.Text = "Alpha"
-        Assert.True(Page.Validate())
-        Assert.Equal(Sql.Connection("M2MSystem"), Mfg.SystemConnectionString)
+            Page.txtPassword.Text = "Alpha"
+            Wizard.btnNext.PerformClick()
+            Assert.IsType(Of CompanyDataDatabasesControl)(Wizard.Panel1.Controls(0))
+            Assert.Equal(Sql.Connection("M2MSystem"), Mfg.SystemConnectionString)
+            Assert.Equal("Provider=SQLNCLI10.1;" & Sql.Connection("M2MSystem"), Mfg.UtilConnectionString)
+        Finally
+            Wizard.Close()
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "PELNOTORGateway.config"))
+        End Try
     End Sub
 
     ''' <summary>

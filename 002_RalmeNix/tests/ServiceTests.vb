@@ -113,6 +113,8 @@ Public Class ServiceTests
         Done.Open(Config)
         Assert.Equal("http://portal.test/info/connectioncheck/?ip=127.0.0.1:8080&dir=PELNOTORGateway&secure=True", OpenedAddress(Done, Done.btnTestConnection))
         Config.Port = ""
+        Done = New Finish
+        Done.Open(Config)
         Assert.Equal("http://portal.test/info/connectioncheck/?ip=127.0.0.1&dir=PELNOTORGateway&secure=True", OpenedAddress(Done, Done.btnTestConnection))
     End Sub
 

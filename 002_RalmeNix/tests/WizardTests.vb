@@ -39,7 +39,7 @@ Public Class WizardTests
     ''' <summary>
     ''' Puts the wizard on a page for the manufacturer given, as Next would have left it.
     ''' </summary>
-    Private Shared Sub PutOn(ByVal Wizard As frmWizard, ByVal Page As String, ByVal Mfg As ManufacturerContainer)
+    Friend Shared Sub PutOn(ByVal Wizard As frmWizard, ByVal Page As String, ByVal Mfg As ManufacturerContainer)
         Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim StepField As Reflection.FieldInfo = GetType(frmWizard).GetField("Step", Flags)
         StepField.SetValue(Wizard, [Enum].Parse(StepField.FieldType, Page))
