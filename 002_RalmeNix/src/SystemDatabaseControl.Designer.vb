@@ -74,7 +74,7 @@ Partial Class SystemDatabaseControl
         Me.lblServer.ForeColor = System.Drawing.SystemColors.ControlLightLight
         Me.lblServer.Location = New System.Drawing.Point(8, 34)
         Me.lblServer.Name = "lblServer"
-        Me.lblServer.Size = New System.Drawing.Size(120, 16)
+        Me.lblServer.Size = New System.Drawing.Size(120, 23)
         Me.lblServer.Text = "Server Name:"
         '
         'txtServer
@@ -92,7 +92,7 @@ Partial Class SystemDatabaseControl
         Me.lblDatabase.ForeColor = System.Drawing.SystemColors.ControlLightLight
         Me.lblDatabase.Location = New System.Drawing.Point(8, 66)
         Me.lblDatabase.Name = "lblDatabase"
-        Me.lblDatabase.Size = New System.Drawing.Size(120, 16)
+        Me.lblDatabase.Size = New System.Drawing.Size(120, 23)
         Me.lblDatabase.Text = "Database:"
         '
         'txtDatabase
@@ -110,7 +110,7 @@ Partial Class SystemDatabaseControl
         Me.lblUserName.ForeColor = System.Drawing.SystemColors.ControlLightLight
         Me.lblUserName.Location = New System.Drawing.Point(8, 98)
         Me.lblUserName.Name = "lblUserName"
-        Me.lblUserName.Size = New System.Drawing.Size(120, 16)
+        Me.lblUserName.Size = New System.Drawing.Size(120, 23)
         Me.lblUserName.Text = "Username:"
         '
         'txtUserName
@@ -128,7 +128,7 @@ Partial Class SystemDatabaseControl
         Me.lblPassword.ForeColor = System.Drawing.SystemColors.ControlLightLight
         Me.lblPassword.Location = New System.Drawing.Point(8, 130)
         Me.lblPassword.Name = "lblPassword"
-        Me.lblPassword.Size = New System.Drawing.Size(120, 16)
+        Me.lblPassword.Size = New System.Drawing.Size(120, 23)
         Me.lblPassword.Text = "Password:"
         '
         'txtPassword
