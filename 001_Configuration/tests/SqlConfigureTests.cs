@@ -49,8 +49,8 @@ namespace Configuration.Tests
 		{
 			// "Admin" and "Alpha" as the util database stores them.
 			string user = "e\u00caX\u00c2Q", password = "e\u00d2c\u00ccN";
-			File.WriteAllText(Path.Combine(Folder, "M2MSystem", "UTComp.tsv"),
-				"frecid\tfcSQLServer\tfcSQLDB\tfcsqluser\tfcsqlpass\n02\tdb2\tM2M02\t" + user + "\t" + password + "\n01 \tdb1\tM2M01\t" + user + "\t" + password + "\n", Encoding.UTF8);
+			File.WriteAllText(Path.Combine(Folder, "M2MSystem", "utcomp.tsv"),
+				"frecid\tfcsqlserver\tfcsqldb\tfcsqluser\tfcsqlpass\n02\tdb2\tM2M02\t" + user + "\t" + password + "\n01 \tdb1\tM2M01\t" + user + "\t" + password + "\n", Encoding.UTF8);
 
 			string xml = new Configure("").GetCompanyDatabases500(Connection("Alpha"));
 			Connection connection = (Connection)new XmlSerializer(typeof(Connection)).Deserialize(new StringReader(xml));

@@ -60,7 +60,7 @@ namespace SqlServerStandIn
 
 		private static Table ReadTable(string path)
 		{
-			if (!File.Exists(path))
+			if (path == null || !File.Exists(path))
 				return null;
 			string[] lines = File.ReadAllLines(path, Encoding.UTF8).Where(line => line.Length > 0).ToArray();
 			Table table = new Table();
@@ -79,17 +79,19 @@ namespace SqlServerStandIn
 				list.Rows.AddRange(DatabaseNames().Select(name => new[] { name }));
 				return list;
 			}
+			string tables = Path.Combine(Folder, database);
 			if (!query.Function)
-				return ReadTable(Path.Combine(Folder, database, query.Source + ".tsv")) ?? throw new SqlError(208, 16, "Invalid object name '" + query.Source + "'.");
+				return ReadTable(Directory.Exists(tables) ? Directory.GetFiles(tables, "*.tsv").FirstOrDefault(file => Path.GetFileNameWithoutExtension(file).Equals(query.Source, StringComparison.OrdinalIgnoreCase)) : null)
+					?? throw new SqlError(208, 16, "Invalid object name '" + query.Source + "'.");
 			if (!query.Source.Equals("sys.fn_listextendedproperty", StringComparison.OrdinalIgnoreCase))
 				throw new SqlError(208, 16, "Invalid object name '" + query.Source + "'.");
-			// fn_listextendedproperty(name, ...): objtype, objname, name and value of the
-			// database's properties, only the named one when the first argument is a string.
-			Table stored = ReadTable(Path.Combine(Folder, database, "sys.extended_properties.tsv"));
+			// fn_listextendedproperty(N'name', ...): objtype, objname, name and value of the
+			// database's property of that name.
+			Table stored = ReadTable(Path.Combine(tables, "sys.extended_properties.tsv"));
 			Table properties = new Table();
 			properties.Columns.AddRange(new[] { "objtype", "objname", "name", "value" });
 			foreach (string[] row in stored == null ? new List<string[]>() : stored.Rows)
-				if (query.Arguments.Count == 0 || query.Arguments[0] == null || query.Arguments[0] == row[0])
+				if (query.Argument == row[0])
 					properties.Rows.Add(new[] { null, null, row[0], row.Length > 1 ? row[1] : null });
 			return properties;
 		}
@@ -106,14 +108,12 @@ namespace SqlServerStandIn
 					throw new SqlError(207, 16, "Invalid column name '" + column + "'.");
 				return index;
 			};
-			int[] picked = query.Columns == null ? Enumerable.Range(0, source.Columns.Count).ToArray() : query.Columns.Select(ordinal).ToArray();
+			int[] picked = query.Column == null ? Enumerable.Range(0, source.Columns.Count).ToArray() : new[] { ordinal(query.Column) };
 			IEnumerable<string[]> rows = source.Rows;
 			if (query.OrderBy != null)
 			{
 				int key = ordinal(query.OrderBy);
-				rows = query.Descending
-					? rows.OrderByDescending(row => Cell(row, key), StringComparer.OrdinalIgnoreCase)
-					: rows.OrderBy(row => Cell(row, key), StringComparer.OrdinalIgnoreCase);
+				rows = rows.OrderBy(row => Cell(row, key), StringComparer.OrdinalIgnoreCase);
 			}
 			Table result = new Table();
 			result.Columns.AddRange(picked.Select(index => source.Columns[index]));
@@ -128,16 +128,16 @@ namespace SqlServerStandIn
 	}
 
 	/// <summary>
-	/// SELECT * | column, ... FROM table | function(arguments) [ORDER BY column [ASC|DESC]]
+	/// SELECT * | column FROM table | function(N'name', ...) [ORDER BY column]
 	/// </summary>
 	public class Query
 	{
-		public List<string> Columns;
+		public string Column;
 		public string Source;
 		public bool Function;
-		public List<string> Arguments = new List<string>();
+		/// <summary>The function's first argument, a string.</summary>
+		public string Argument;
 		public string OrderBy;
-		public bool Descending;
 
 		private readonly List<string> Tokens = new List<string>();
 		private int Position;
@@ -154,30 +154,16 @@ namespace SqlServerStandIn
 				else if (c == '\'' || ((c == 'N' || c == 'n') && i + 1 < sql.Length && sql[i + 1] == '\''))
 				{
 					// A string literal keeps its opening quote so that it differs from a name.
-					int start = sql.IndexOf('\'', i) + 1;
-					StringBuilder text = new StringBuilder("'");
-					for (i = start; i < sql.Length; i++)
-					{
-						if (sql[i] == '\'' && i + 1 < sql.Length && sql[i + 1] == '\'')
-							text.Append(sql[++i]);
-						else if (sql[i] == '\'')
-							break;
-						else
-							text.Append(sql[i]);
-					}
-					i++;
-					tokens.Add(text.ToString());
-				}
-				else if (c == '[')
-				{
-					int end = sql.IndexOf(']', i);
-					tokens.Add(sql.Substring(i + 1, end - i - 1));
+					int start = sql.IndexOf('\'', i) + 1, end = sql.IndexOf('\'', start);
+					if (end < 0)
+						end = sql.Length;
+					tokens.Add("'" + sql.Substring(start, end - start));
 					i = end + 1;
 				}
-				else if (char.IsLetterOrDigit(c) || c == '_' || c == '@' || c == '#')
+				else if (char.IsLetterOrDigit(c) || c == '_')
 				{
 					int start = i;
-					while (i < sql.Length && (char.IsLetterOrDigit(sql[i]) || sql[i] == '_' || sql[i] == '@' || sql[i] == '#' || sql[i] == '$'))
+					while (i < sql.Length && (char.IsLetterOrDigit(sql[i]) || sql[i] == '_'))
 						i++;
 					tokens.Add(sql.Substring(start, i - start));
 				}
@@ -233,36 +219,26 @@ namespace SqlServerStandIn
 			query.Tokens.AddRange(Tokenize(sql));
 			query.Expect("SELECT");
 			if (!query.Accept("*"))
-			{
-				query.Columns = new List<string>();
-				do
-					query.Columns.Add(query.Name());
-				while (query.Accept(","));
-			}
+				query.Column = query.Name();
 			query.Expect("FROM");
 			query.Source = query.Name();
-			if (query.Source.StartsWith("dbo.", StringComparison.OrdinalIgnoreCase))
-				query.Source = query.Source.Substring(4);
 			if (query.Accept("("))
 			{
 				query.Function = true;
+				string first = query.Peek();
+				if (first != null && first.StartsWith("'"))
+					query.Argument = first.Substring(1);
 				while (!query.Accept(")"))
 				{
-					string argument = query.Peek();
-					if (argument == null)
+					if (query.Peek() == null)
 						throw new SqlError(102, 15, "Incorrect syntax near '('.");
 					query.Position++;
-					if (argument != ",")
-						query.Arguments.Add(argument.StartsWith("'") ? argument.Substring(1) : null);
 				}
 			}
 			if (query.Accept("ORDER"))
 			{
 				query.Expect("BY");
 				query.OrderBy = query.Name();
-				query.Descending = query.Accept("DESC");
-				if (!query.Descending)
-					query.Accept("ASC");
 			}
 			if (query.Peek() != null)
 				throw new SqlError(102, 15, "Incorrect syntax near '" + query.Peek() + "'.");

@@ -13,8 +13,10 @@ namespace SqlServerStandIn
 {
 	public class TdsServer
 	{
-		private const byte PreLogin = 0x12, Login7 = 0x10, SqlBatch = 0x01, Attention = 0x06, TabularResult = 0x04;
+		private const byte PreLogin = 0x12, Login7 = 0x10, SqlBatch = 0x01, TabularResult = 0x04;
 		private const int PacketSize = 4096;
+		/// <summary>LCID 1033, case-insensitive (SQL_Latin1_General_CP1_CI_AS), for the server and its columns.</summary>
+		private static readonly byte[] Collation = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
 		private readonly TcpListener Listener;
 		private readonly Database Data;
 
@@ -81,8 +83,6 @@ namespace SqlServerStandIn
 						}
 						else if (type == SqlBatch && database != null)
 							Send(stream, Batch(message, database));
-						else if (type == Attention)
-							Send(stream, Done(0x0020, 0));
 					}
 				}
 				catch (IOException)
@@ -176,9 +176,8 @@ namespace SqlServerStandIn
 		{
 			string user = LoginText(login, 40), password = LoginText(login, 44, true), requested = LoginText(login, 68);
 			string database = Data.Find(requested.Length == 0 ? "master" : requested);
-			bool integrated = (login[25] & 0x80) != 0;
 			MemoryStream answer = new MemoryStream();
-			if (integrated || !Data.CheckLogin(user, password))
+			if (!Data.CheckLogin(user, password))
 				Error(answer, new SqlError(18456, 14, "Login failed for user '" + user + "'."));
 			else if (database == null)
 				Error(answer, new SqlError(4060, 11, "Cannot open database \"" + requested + "\" requested by the login. The login failed."));
@@ -186,6 +185,8 @@ namespace SqlServerStandIn
 			{
 				EnvChange(answer, 1, database, "master");
 				EnvChange(answer, 4, PacketSize.ToString(), PacketSize.ToString());
+				// The server's collation, which SqlClient needs to find a column by its name in any case.
+				Token(answer, 0xE3, Concat(new byte[] { 7, (byte)Collation.Length }, Collation, new byte[] { 0 }));
 				// LOGINACK: interface, TDS version 7.4, program name and version.
 				byte[] name = Encoding.Unicode.GetBytes("SQL Server stand-in");
 				Token(answer, 0xAD, Concat(new byte[] { 1, 0x74, 0, 0, 4, (byte)(name.Length / 2) }, name, new byte[] { 14, 0, 0, 0 }));
@@ -213,7 +214,7 @@ namespace SqlServerStandIn
 				foreach (string column in result.Columns)
 				{
 					byte[] name = Encoding.Unicode.GetBytes(column);
-					byte[] type = { 0, 0, 0, 0, 0x01, 0x00, 0xE7, 0x40, 0x1F, 0x09, 0x04, 0xD0, 0x00, 0x34, (byte)column.Length };
+					byte[] type = Concat(new byte[] { 0, 0, 0, 0, 0x01, 0x00, 0xE7, 0x40, 0x1F }, Collation, new[] { (byte)column.Length });
 					answer.Write(type, 0, type.Length);
 					answer.Write(name, 0, name.Length);
 				}
