@@ -45,7 +45,7 @@ Public Class Server
 
     Private Sub Answer(ByVal Context As HttpListenerContext)
         Dim Request As New XmlDocument
-        Dim Reply As String
+        Dim Reply As Byte()
         Try
             Request.Load(Context.Request.InputStream)
             Dim Names As New XmlNamespaceManager(Request.NameTable)
@@ -72,10 +72,9 @@ Public Class Server
             Context.Response.StatusCode = 500
             Reply = Fault(ex.Message)
         End Try
-        Dim Body As Byte() = Encoding.UTF8.GetBytes(Reply)
         Context.Response.ContentType = "text/xml; charset=utf-8"
-        Context.Response.ContentLength64 = Body.Length
-        Context.Response.OutputStream.Write(Body, 0, Body.Length)
+        Context.Response.ContentLength64 = Reply.Length
+        Context.Response.OutputStream.Write(Reply, 0, Reply.Length)
         Context.Response.Close()
     End Sub
 
@@ -83,7 +82,7 @@ Public Class Server
     ''' The wrapped document/literal response: OperationResponse, holding OperationResult when
     ''' there is a result.
     ''' </summary>
-    Private Shared Function Response(ByVal Operation As XmlElement, ByVal Result As String) As String
+    Private Shared Function Response(ByVal Operation As XmlElement, ByVal Result As String) As Byte()
         Return Envelope(Sub(Writer)
                             Writer.WriteStartElement(Operation.LocalName & "Response", Operation.NamespaceURI)
                             If Result IsNot Nothing Then Writer.WriteElementString(Operation.LocalName & "Result", Operation.NamespaceURI, Result)
@@ -91,7 +90,7 @@ Public Class Server
                         End Sub)
     End Function
 
-    Private Shared Function Fault(ByVal Message As String) As String
+    Private Shared Function Fault(ByVal Message As String) As Byte()
         Return Envelope(Sub(Writer)
                             Writer.WriteStartElement("soap", "Fault", SOAP)
                             Writer.WriteElementString("faultcode", "soap:Client")
@@ -100,16 +99,19 @@ Public Class Server
                         End Sub)
     End Function
 
-    Private Shared Function Envelope(ByVal Content As Action(Of XmlWriter)) As String
-        Dim Text As New StringBuilder
-        Using Writer As XmlWriter = XmlWriter.Create(Text)
+    ''' <summary>
+    ''' The envelope as UTF-8 bytes, as its XML declaration says.
+    ''' </summary>
+    Private Shared Function Envelope(ByVal Content As Action(Of XmlWriter)) As Byte()
+        Dim Text As New MemoryStream
+        Using Writer As XmlWriter = XmlWriter.Create(Text, New XmlWriterSettings With {.Encoding = New UTF8Encoding(False)})
             Writer.WriteStartElement("soap", "Envelope", SOAP)
             Writer.WriteStartElement("soap", "Body", SOAP)
             Content(Writer)
             Writer.WriteEndElement()
             Writer.WriteEndElement()
         End Using
-        Return Text.ToString()
+        Return Text.ToArray()
     End Function
 End Class
 
