@@ -250,8 +250,8 @@ Public Class CompanyDataDatabasesControl
                 ' From 751 upward, credentials are read with the salt columns. Older rows use the
                 ' version-keyed Decrypt.
                 If Convert.ToDouble(CurrentVersion) >= 751 Then
-                    User = Aptean.Convert.Cryptography.Encrypt(Reader("fcsqluser"), key, Reader("fcsqluserslt"))
-                    Password = Aptean.Convert.Cryptography.Encrypt(Reader("fcsqlpass"), key, Reader("fcsqlpassslt"))
+                    User = Aptean.Convert.Cryptography.Decrypt(Reader("fcsqluser"), key, Reader("fcsqluserslt"))
+                    Password = Aptean.Convert.Cryptography.Decrypt(Reader("fcsqlpass"), key, Reader("fcsqlpassslt"))
                 Else
                     User = DatabaseFunctions.Decrypt(Reader("fcsqluser"), CurrentVersion).Trim
                     Password = DatabaseFunctions.Decrypt(Reader("fcsqlpass").trim, CurrentVersion)
