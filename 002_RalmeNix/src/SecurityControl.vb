@@ -122,7 +122,7 @@ Public Class SecurityControl
                                 Configuration.VirtualDirectory
             VDir = New DirectoryEntry(TargetString)
             VDir.Properties("AccessRead").Item(0) = True
-            VDir.Properties("AccessWrite").Item(0) = True
+            VDir.Properties("AccessWrite").Item(0) = False
             VDir.Properties("AccessExecute").Item(0) = False
             VDir.Properties("AuthAnonymous").Item(0) = True
             VDir.Properties("AuthBasic").Item(0) = False
