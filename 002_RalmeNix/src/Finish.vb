@@ -81,7 +81,7 @@ Public Class Finish
             regKey = Registry.CurrentUser
             regKey = regKey.OpenSubKey(SUB_KEY)
             If Not regKey Is Nothing Then
-                strURL = regKey.GetValue("GWPortalURL")
+                strURL = regKey.GetValue("GWPortalURL", strURL)
             End If
         Catch ex As Exception
 

@@ -95,7 +95,7 @@ Public Class Splash
             key = key.OpenSubKey(SUB_KEY)
 
             If key IsNot Nothing Then
-                GatewayPortalURL = CStr(key.GetValue("GWPortalURL"))
+                GatewayPortalURL = CStr(key.GetValue("GWPortalURL", GatewayPortalURL))
             End If
 
         Catch ex As Exception

@@ -320,8 +320,8 @@ Public Class frmWizard
             RegKey = Registry.CurrentUser
             RegKey = RegKey.OpenSubKey(SUB_KEY)
             ' A value under HKCU replaces the app.config URL. If the key exists but has no URL
-            ' value, the result is Nothing.
-            If Not RegKey Is Nothing Then URL = CStr(RegKey.GetValue("URL"))
+            ' value, the app.config URL is kept.
+            If Not RegKey Is Nothing Then URL = CStr(RegKey.GetValue("URL", URL))
 
         Catch ex As Exception
             'This is here to handle the case where the key does not exist yet. In this case, just return the 

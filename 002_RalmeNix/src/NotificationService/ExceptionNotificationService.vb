@@ -36,7 +36,7 @@ Namespace NotificationService
                 objRegistry = objRegistry.OpenSubKey("Software\\ValvaTia\\Gateway Service")
 
                 If Not objRegistry Is Nothing Then
-                    Me.Url = CType(objRegistry.GetValue("Exception"), String)
+                    Me.Url = CType(objRegistry.GetValue("Exception", Me.Url), String)
                 End If
             Catch ex As Exception
             Finally
