@@ -44,7 +44,7 @@ Public Class ValvaTiaVersion
             btn75.Checked = False
             btn751.Checked = False
 
-            If Manufacturer.ValvaTiaVersion Is Nothing Then Manufacturer.ValvaTiaVersion = "6.00"
+            If Manufacturer.ValvaTiaVersion Is Nothing Then Manufacturer.ValvaTiaVersion = "600"
             ' Versions are stored as dotless codes. For example, "5.60 - 5.51" is "550" and "7.51"
             ' is "751". Unmatched text leaves all buttons cleared.
             Select Case Manufacturer.ValvaTiaVersion

@@ -19,12 +19,18 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub ValvaTiaVersionWithNoVersionChosenFailsAndKeepsTheVersion()
+    Public Sub ValvaTiaVersionDefaultsTo600AndWithNoVersionChosenFailsAndKeepsTheVersion()
         Dim Page As New ValvaTiaVersion
         Dim Mfg As New ManufacturerContainer
         Page.Open(Mfg)
+        Assert.True(Page.btn6.Checked)
+        Assert.True(Page.Validate())
+        Assert.Equal("600", Mfg.ValvaTiaVersion)
+
+        Mfg.ValvaTiaVersion = "999"
+        Page.Open(Mfg)
         Assert.False(Page.Validate())
-        Assert.Equal("6.00", Mfg.ValvaTiaVersion)
+        Assert.Equal("999", Mfg.ValvaTiaVersion)
     End Sub
 
     <Fact>
