@@ -130,6 +130,7 @@ Public Class CompanySQLDatabaseControl
                             If Not .SystemObject Then lstDatabases.Items.Add(.Name)
                         End With
                     Next
+                    Server.DisConnect()
                     ' Selects the company's saved database again once the list has been refilled.
                     lstDatabases.Text = DatabaseFunctions.GetDatabase(Company.ConnectionString)
                 End If

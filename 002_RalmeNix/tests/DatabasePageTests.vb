@@ -100,9 +100,14 @@ Public Class DatabasePageTests
         Environment.SetEnvironmentVariable("SQLDMO_SERVERS", Sql.Address)
         Try
             Page.Open(Company, "")
+            Page.Open(Company, "")
         Finally
             Environment.SetEnvironmentVariable("SQLDMO_SERVERS", Nothing)
         End Try
+        ' Each listing disconnects, so the pool keeps one connection to the server.
+        Dim ServerPort As Integer = CInt(Sql.Address.Split(","c)(1))
+        Assert.Equal(1, Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpConnections().Count(
+                     Function(Tcp) Tcp.RemoteEndPoint.Port = ServerPort AndAlso Tcp.State = Net.NetworkInformation.TcpState.Established))
         Assert.Equal({Sql.Address}, Page.lstServers.Items.Cast(Of String)())
         Assert.Equal({"M2M01", "M2M02"}, Page.lstDatabases.Items.Cast(Of String)())
         Assert.Equal("M2M01", Page.lstDatabases.Text)

@@ -1,7 +1,7 @@
 ' Stand-in for SQL-DMO, SQL Server's COM management library, which can't be had here. It holds only
 ' the members the wizard calls. Server discovery lists the names in the SQLDMO_SERVERS environment
 ' variable (separated by ";"); Connect opens a real SqlClient connection to the server and reads its
-' databases with a query.
+' databases with a query, and the connection stays open until DisConnect.
 Imports System.Collections.Generic
 Imports System.Data.SqlClient
 
@@ -40,6 +40,7 @@ Namespace SQLDMO
     Public Class SQLServer
         Private Shared ReadOnly SystemDatabases As String() = {"master", "model", "msdb", "tempdb"}
         Private List As DatabaseList
+        Private Connection As SqlConnection
 
         ''' <summary>
         ''' True logs in with the Windows account (integrated security) instead of a SQL login.
@@ -56,18 +57,21 @@ Namespace SQLDMO
                 Builder.Password = Password
             End If
             Dim Found As New List(Of Database)
-            Using Connection As New SqlConnection(Builder.ConnectionString)
-                Connection.Open()
-                Using Command As New SqlCommand("SELECT name FROM sys.databases ORDER BY name", Connection)
-                    Using Reader As SqlDataReader = Command.ExecuteReader()
-                        While Reader.Read()
-                            Dim Name As String = Reader.GetString(0)
-                            Found.Add(New Database(Name, Array.IndexOf(SystemDatabases, Name.ToLowerInvariant()) > -1))
-                        End While
-                    End Using
+            Connection = New SqlConnection(Builder.ConnectionString)
+            Connection.Open()
+            Using Command As New SqlCommand("SELECT name FROM sys.databases ORDER BY name", Connection)
+                Using Reader As SqlDataReader = Command.ExecuteReader()
+                    While Reader.Read()
+                        Dim Name As String = Reader.GetString(0)
+                        Found.Add(New Database(Name, Array.IndexOf(SystemDatabases, Name.ToLowerInvariant()) > -1))
+                    End While
                 End Using
             End Using
             List = New DatabaseList(Found)
+        End Sub
+
+        Public Sub DisConnect()
+            Connection.Close()
         End Sub
 
         Public ReadOnly Property Databases() As DatabaseList
