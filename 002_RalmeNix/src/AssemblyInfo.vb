@@ -1,7 +1,7 @@
 Public Class AssemblyInfo
     Dim myType As Type
     Public Sub New()
-        myType = GetType(System.Windows.Forms.MainMenu)
+        myType = GetType(AssemblyInfo)
     End Sub
     Public ReadOnly Property Product() As String
         Get

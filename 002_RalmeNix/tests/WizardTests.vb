@@ -22,6 +22,7 @@ Public Class WizardTests
             Dim Wizard As frmWizard = OpenWizard()
             Assert.True(File.Exists(ConfigPath))
             Assert.Equal("Start", Wizard.btnNext.Text)
+            Assert.Equal("RalmeNix", New AssemblyInfo().Product)
             Assert.IsType(Of Splash)(Wizard.Panel1.Controls(0))
             Wizard.Close()
 
