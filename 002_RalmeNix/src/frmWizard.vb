@@ -239,7 +239,6 @@ Public Class frmWizard
             ' The service is called only when the button reads "Save", which ShowPage sets on
             ' the ConfigurationView page. If UpdateMfgs throws, the file below is not written.
             If Me.btnFinished.Text = "Save" Then
-                Me.Step = Steps.Finish
                 For Each Manufacturer As Documents.Configuration.ManufacturerContainer In Me.Configuration.Manufacturers
                     ' On the first save, each service reply is stored as IPAddress, so with
                     ' several manufacturers the last reply is kept. Configured is set only
@@ -250,6 +249,9 @@ Public Class frmWizard
                         Me.UpdateMfgs(Me.Configuration, Manufacturer.SiteID, Manufacturer.ValvaTiaVersion)
                     End If
                 Next
+                ' Set only once every manufacturer is registered, so a failed call leaves the
+                ' wizard on the configuration view.
+                Me.Step = Steps.Finish
             End If
 
             ' Once Configured is set, ShowPage uses the configured button layout and the
@@ -258,12 +260,11 @@ Public Class frmWizard
             Me.WriteFile(Me.Serialize(Me.Configuration, GetType(Documents.Configuration.Gateway)))
 
             Me.ShowPage()
+            ' Cleared once the save has succeeded; after a failed one, Back and Next still edit it.
+            Me.Manufacturer = Nothing
 
         Catch ex As Exception
             Publisher.Publish(New BCException("Error in button finished event.", ex))
-        Finally
-            ' Cleared after each save attempt, whether or not it succeeded.
-            Me.Manufacturer = Nothing
         End Try
     End Sub
 
@@ -519,6 +520,7 @@ Public Class frmWizard
         Catch ex As Exception
             Throw New BCException("Failure writing PELNOTORGateway.config.", ex)
         Finally
+            If Not Buffer Is Nothing Then Buffer.Close()
             Buffer = Nothing
             file = Nothing
         End Try
