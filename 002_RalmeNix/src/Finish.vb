@@ -86,6 +86,7 @@ Public Class Finish
         Catch ex As Exception
 
         Finally
+            If Not regKey Is Nothing Then regKey.Close()
             regKey = Nothing
         End Try
 

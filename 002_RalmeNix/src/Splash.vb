@@ -101,6 +101,7 @@ Public Class Splash
         Catch ex As Exception
             'Do nothing
         Finally
+            If key IsNot Nothing Then key.Close()
             key = Nothing
         End Try
 

@@ -328,6 +328,7 @@ Public Class frmWizard
             'This is here to handle the case where the key does not exist yet. In this case, just return the 
             'webservice url from the app.config file. No problems
         Finally
+            If Not RegKey Is Nothing Then RegKey.Close()
             RegKey = Nothing
         End Try
         Return URL

@@ -40,6 +40,7 @@ Namespace NotificationService
                 End If
             Catch ex As Exception
             Finally
+                If Not objRegistry Is Nothing Then objRegistry.Close()
                 objRegistry = Nothing
             End Try
         End Sub
