@@ -205,16 +205,16 @@ Public Class CompanyDataDatabasesControl
 
         Catch ex As Exception
             Throw New BCException("Failure getting PELNOTOR Version", ex)
+        Finally
+            '//Dispose of Command
+            SQLCommand = Nothing
+
+            '//Close Connection
+            If Not SQLConnection Is Nothing Then
+                SQLConnection.Close()
+                SQLConnection = Nothing
+            End If
         End Try
-
-        '//Dispose of Command
-        SQLCommand = Nothing
-
-        '//Close Connection
-        If Not SQLConnection Is Nothing Then
-            SQLConnection.Close()
-            SQLConnection = Nothing
-        End If
         Return intPELNOTORVersion
 
     End Function

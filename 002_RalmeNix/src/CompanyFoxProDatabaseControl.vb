@@ -100,6 +100,7 @@ Public Class CompanyFoxProDatabaseControl
                 End If
             Else
                 Validate = False
+                lblValidationSummary.Text = "Error: FoxPro database path is required"
                 lblValidationSummary.Visible = True
             End If
         Catch ex As Exception

@@ -28,7 +28,7 @@ Public Class Manufacturers
                 lstManufacturers.Items.Add(Manufacturer.ID)
             Next
             Dim lngListIndex As Integer
-            ' Selection tries Mfg's ID first, then "Default", then index 1.
+            ' Selection tries Mfg's ID first, then "Default", then the first entry.
             lngListIndex = lstManufacturers.FindStringExact(Mfg.ID)
             If lngListIndex <> -1 Then
                 lstManufacturers.SelectedIndex = lngListIndex
@@ -37,7 +37,7 @@ Public Class Manufacturers
                 If lngListIndex <> -1 Then
                     lstManufacturers.SelectedIndex = lngListIndex
                 Else
-                    lstManufacturers.SelectedIndex = 1
+                    lstManufacturers.SelectedIndex = 0
                 End If
             End If
         Catch ex As Exception

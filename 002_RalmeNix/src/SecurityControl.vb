@@ -21,6 +21,7 @@ Public Class SecurityControl
             Configuration = Config
             PopulateAnonymousUser()
             DisplayAnonymousUser()
+            Return True
         Catch ex As Exception
             Throw New BCException("Failure opening User Ctrl.", ex)
         End Try
@@ -42,7 +43,7 @@ Public Class SecurityControl
                 Valid = True
             End If
 
-            If txtSecurityUserName.Text = "" Then
+            If txtSecurityUserName.Text.Trim = "" Then
                 If Valid = False Then
                     Me.lblValidationSummary.Visible = True
                     sb.Append(", Username is required")
@@ -53,7 +54,7 @@ Public Class SecurityControl
                 Valid = False
             End If
 
-            If txtSecurityPassword.Text = "" Then
+            If txtSecurityPassword.Text.Trim = "" Then
                 If Valid = False Then
                     Me.lblValidationSummary.Visible = True
                     sb.Append(", Password is required")

@@ -61,6 +61,7 @@ Public Class Splash
                 btnTestConnection.Visible = False
                 lblTestPELNOTORGateway.Visible = False
             End If
+            Return True
         Catch ex As Exception
             Throw New BCException("Failure opening User Ctrl.", ex)
         End Try

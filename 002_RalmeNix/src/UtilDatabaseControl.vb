@@ -76,7 +76,7 @@ Public Class UtilDatabaseControl
                   lblValidationSummary.Text &= ex.Message + ControlChars.CrLf
                   ex = ex.InnerException
                End While
-               If lblValidationSummary.Text = "Error: Feature is not available." Then
+               If lblValidationSummary.Text.Trim = "Error: Feature is not available." Then
                   lblValidationSummary.Text = "Error: Util path is required."
                End If
                Validate = False

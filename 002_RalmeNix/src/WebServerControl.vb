@@ -71,6 +71,7 @@ Public Class WebServerControl
             Me.lblPortError.Visible = False
 
             Call PopulateWebServers()
+            Return True
 
         Catch ex As Exception
             Throw New BCException("Failure opening User Ctrl.", ex)
@@ -145,6 +146,7 @@ Public Class WebServerControl
                         'Add the website to the list with the service number as the KEY and the ServerComment as the value.
                         Me.WebServers.Add(New DictionaryEntry(oWebSvr.Name, oWebSvr.Properties("ServerComment")(0)))
                     End If
+                    oWebSvr.Dispose()
                 Next
 
                 Call DisplayWebServers()
@@ -157,6 +159,7 @@ Public Class WebServerControl
         Catch ex As Exception
             Throw New BCException("Failure populating web server.", ex)
         Finally
+            If Not oW3Svc Is Nothing Then oW3Svc.Dispose()
             oW3Svc = Nothing
         End Try
     End Sub
@@ -216,6 +219,8 @@ Public Class WebServerControl
         Catch ex As Exception
             Throw New BCException("Failure creating Virtual Directory.", ex)
         Finally
+            If Not oRoot Is Nothing Then oRoot.Dispose()
+            If Not oVir Is Nothing Then oVir.Dispose()
             oRoot = Nothing
             oVir = Nothing
         End Try
@@ -246,6 +251,7 @@ Public Class WebServerControl
             Throw New BCException("Error: Faliure to update virtual directory settings. " & ex.Message, ex)
         Finally
             oVDir = Nothing
+            If Not oDE Is Nothing Then oDE.Dispose()
             oDE = Nothing
         End Try
     End Sub
