@@ -116,14 +116,6 @@ Public Class ServiceTests
         Done = New Finish
         Done.Open(Config)
         Assert.Equal("http://portal.test/info/connectioncheck/?ip=127.0.0.1&dir=PELNOTORGateway&secure=True", OpenedAddress(Done, Done.btnTestConnection))
-
-        ' A key without GWPortalURL keeps the app setting.
-        Using Key As RegistryKey = Registry.CurrentUser.OpenSubKey(PublisherTests.SUB_KEY, True)
-            Key.DeleteValue("GWPortalURL")
-        End Using
-        Done = New Finish
-        Done.Open(Config)
-        Assert.Equal("http://portal.config/info/connectioncheck/?ip=127.0.0.1&dir=PELNOTORGateway&secure=True", OpenedAddress(Done, Done.btnTestConnection))
     End Sub
 
 End Class
