@@ -5,7 +5,6 @@ using System.Collections;
 using System.Data;
 using System.Data.OleDb;
 using System.Data.SqlClient;
-using System.Runtime.CompilerServices;
 using System.Text;
 using System.IO;
 using Microsoft.Win32;
@@ -34,7 +33,7 @@ namespace Configuration
 				sr = objFile.OpenText();
 				ReadFile = sr.ReadToEnd().Trim();
 
-				if ((ReadFile ?? "") == (string.Empty ?? ""))
+				if (string.IsNullOrEmpty(ReadFile))
 					ReadFile = "<gateway/>";
 			}
 			catch (Exception ex)
@@ -205,7 +204,7 @@ namespace Configuration
 								bSQL = objReader.GetBoolean(objReader.GetOrdinal("flsql"));
 							}
 
-							catch (Exception ex)
+							catch (Exception)
 							{
 								bSQL = false;
 							}
@@ -263,16 +262,12 @@ namespace Configuration
 				sValue = default;
 			}
 
-			object argserialized = connection;
-			Type argdocumentType = typeof(Connection);
-			string argdeserialized = Serialize(ref argserialized, ref argdocumentType);
-			connection = (Connection)argserialized;
-			GetCompanyDatabases = argdeserialized;
+			GetCompanyDatabases = Serialize(connection, typeof(Connection));
 
 			return GetCompanyDatabases;
 		}
 
-		public string GetCompanyDatabases500(string sUtilPath)
+		public string GetCompanyDatabases500(string sUtilConnection)
 		{
 			SqlDataReader objReader = default;
 			string GetCompanyDatabases;
@@ -288,12 +283,12 @@ namespace Configuration
 					try
 					{
 						// query the database
-						objReader = QueryData("Select * from UTComp order by frecid", sUtilPath);
+						objReader = QueryData("Select * from UTComp order by frecid", sUtilConnection);
 					}
 
-					catch (Exception ex)
+					catch (Exception)
 					{
-						GetCompanyDatabases = "ERROR: Failure querying database.  Please check your permissions to the '" + sUtilPath.ToUpper() + "' file for the anonymous user.";
+						GetCompanyDatabases = "ERROR: Failure querying database.  Please check your permissions to the '" + sUtilConnection.ToUpper() + "' file for the anonymous user.";
 						return GetCompanyDatabases;
 					}
 
@@ -329,9 +324,9 @@ namespace Configuration
 						}
 					}
 
-					catch (Exception ex)
+					catch (Exception)
 					{
-						GetCompanyDatabases = "ERROR: Failure reading database.  Please check your permissions to the '" + sUtilPath.ToUpper() + "' file for the anonymous user.";
+						GetCompanyDatabases = "ERROR: Failure reading database.  Please check your permissions to the '" + sUtilConnection.ToUpper() + "' file for the anonymous user.";
 						return GetCompanyDatabases;
 					}
 				}
@@ -351,11 +346,7 @@ namespace Configuration
 				sValue = default;
 			}
 
-			object argserialized = connection;
-			Type argdocumentType = typeof(Connection);
-			string argdeserialized = Serialize(ref argserialized, ref argdocumentType);
-			connection = (Connection)argserialized;
-			GetCompanyDatabases = argdeserialized;
+			GetCompanyDatabases = Serialize(connection, typeof(Connection));
 
 			return GetCompanyDatabases;
 		}
@@ -371,7 +362,7 @@ namespace Configuration
 			ManufacturerContainer objManufacturer = new ManufacturerContainer();
 			CompanyContainer objCompany = new CompanyContainer();
 
-			if ((sInstallPath ?? "") != (string.Empty ?? ""))
+			if (!string.IsNullOrEmpty(sInstallPath))
 				RequestDocument.InstallPath = sInstallPath;
 
 			objManufacturer.ID = sMfgID;
@@ -393,7 +384,7 @@ namespace Configuration
 			string Decrypt = "";
 
 			string theDecryption = "";
-			string Hex;
+			string Character;
 			long KeyValue = 0L;
 
 			try
@@ -404,22 +395,22 @@ namespace Configuration
 					Decrypt = "";
 
 				KeyValue = Conversions.ToLong(Conversion.Int(31 + Conversions.ToDouble(Key) % 224));
-				int i = Strings.Len(RuntimeHelpers.GetObjectValue(Value));
+				int i = Strings.Len(Value);
 				int c;
 				for (c = 1; c <= i; c = checked(c + 1))
 				{
-					Hex = Strings.Mid(Conversions.ToString(Value), c, 1);
-					if (Strings.Asc(Hex) == 10)
+					Character = Strings.Mid(Conversions.ToString(Value), c, 1);
+					if (Strings.Asc(Character) == 10)
 					{
 						theDecryption = theDecryption + "\n";
 					}
-					else if (Strings.Asc(Hex) == 13)
+					else if (Strings.Asc(Character) == 13)
 					{
 						theDecryption = theDecryption + "\r";
 					}
 					else
 					{
-						var j = checked((int)(Strings.Asc(Hex) - KeyValue - 31L));
+						var j = checked((int)(Strings.Asc(Character) - KeyValue - 31L));
 						var k = default(string);
 						if (j < 0)
 							k = Conversions.ToString(Strings.Chr(checked(255 - (0 - j) % 224 - 1)));
@@ -428,7 +419,7 @@ namespace Configuration
 							k = Conversions.ToString(Strings.Chr(checked(31 + j % 224 - 1)));
 						}
 						theDecryption += k;
-						KeyValue = Strings.Asc(Hex);
+						KeyValue = Strings.Asc(Character);
 					}
 				}
 				Decrypt = theDecryption;
@@ -482,7 +473,7 @@ namespace Configuration
 				}
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
 				TestMDAC = "ERROR Exception: MDAC is not installed.";
 			}
@@ -506,7 +497,7 @@ namespace Configuration
 					TestOperatingSystem = "ERROR: Determining operating system.";
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
 				TestOperatingSystem = "ERROR Exception: Determining operating system.";
 			}
@@ -531,7 +522,7 @@ namespace Configuration
 					TestOperatingSystemSP = "ERROR: Determining operating system service pack.";
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
 				TestOperatingSystemSP = "ERROR Exception: Determining operating system service pack.";
 			}
@@ -557,7 +548,7 @@ namespace Configuration
 
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
 				TestIIS = "ERROR Exception: Determining IIS version.";
 			}
@@ -584,7 +575,7 @@ namespace Configuration
 					TestIE = "ERROR: Determining IE version.";
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
 				TestIE = "ERROR Exception: Determining IE version.";
 			}
@@ -608,7 +599,7 @@ namespace Configuration
 					TestFrameworkSP = "ERROR: Determining .Net Framework SP.";
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
 				TestFrameworkSP = "ERROR Exception: Determining .Net Framework SP.";
 			}

@@ -52,7 +52,7 @@ namespace Configuration
 		/// <summary>
 		/// The XML text of a document, written as the wizard writes its configuration.
 		/// </summary>
-		protected string Serialize(ref object serialized, ref Type documentType)
+		protected string Serialize(object serialized, Type documentType)
 		{
 			StringWriter OutputStream = new StringWriter();
 			new XmlSerializer(documentType).Serialize(OutputStream, serialized);
