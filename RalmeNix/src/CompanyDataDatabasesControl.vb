@@ -112,7 +112,6 @@ Public Class CompanyDataDatabasesControl
                 lblCompany.Text = "(" & Company.Division & ") " & Company.Name
                 lblCompany.Update()
 
-                Dim Version As Boolean = True
                 ' Versions 4 to 7 are tested as SQL Server, because version 4 companies also get
                 ' SQL connection strings.
                 If Manufacturer.ValvaTiaVersion.Substring(0, 1) = "7" Or _
@@ -122,7 +121,6 @@ Public Class CompanyDataDatabasesControl
                     Try
                         DatabaseFunctions.TestSQLDBConnection(Company.ConnectionString)
                     Catch ex As Exception
-                        Company = Company
                         Message = "Error: "
                         ' Collects the exception chain from outer to inner, one message per line.
                         Do Until ex Is Nothing
@@ -138,7 +136,6 @@ Public Class CompanyDataDatabasesControl
                     Try
                         DatabaseFunctions.TestFoxProDBConnection(Company.ConnectionString)
                     Catch ex As Exception
-                        Company = Company
                         Message = "Error: "
                         Do Until ex Is Nothing
                             Message &= ex.Message & vbCrLf
@@ -175,7 +172,7 @@ Public Class CompanyDataDatabasesControl
 
     '//Gets the Verion of PELNOTOR from the database
     Private Function GetPELNOTORVersion() As Decimal
-        Dim intPELNOTORVersion As Decimal
+        Dim PELNOTORVersion As Decimal
         Dim SQLConnection As System.Data.SqlClient.SqlConnection
         Dim SQLCommand As System.Data.SqlClient.SqlCommand
 
@@ -200,7 +197,7 @@ Public Class CompanyDataDatabasesControl
             ' Needs at least five characters in the value. The result stays 0 when the property is
             ' absent or those characters do not parse in the current culture.
             If Not Version Is Nothing AndAlso Decimal.TryParse(Version.Substring(0, 5), PELNOTORVersionDecimal) Then
-                intPELNOTORVersion = PELNOTORVersionDecimal
+                PELNOTORVersion = PELNOTORVersionDecimal
             End If
 
         Catch ex As Exception
@@ -215,7 +212,7 @@ Public Class CompanyDataDatabasesControl
                 SQLConnection = Nothing
             End If
         End Try
-        Return intPELNOTORVersion
+        Return PELNOTORVersion
 
     End Function
 
@@ -249,7 +246,7 @@ Public Class CompanyDataDatabasesControl
 
                 ' From 751 upward, credentials are read with the salt columns. Older rows use the
                 ' version-keyed Decrypt.
-                If Convert.ToDouble(CurrentVersion) >= 751 Then
+                If CurrentVersion >= 751 Then
                     User = Aptean.Convert.Cryptography.Decrypt(Reader("fcsqluser"), key, Reader("fcsqluserslt"))
                     Password = Aptean.Convert.Cryptography.Decrypt(Reader("fcsqlpass"), key, Reader("fcsqlpassslt"))
                 Else

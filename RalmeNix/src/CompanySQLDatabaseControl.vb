@@ -14,7 +14,7 @@ Public Class CompanySQLDatabaseControl
     Public ReadOnly Property ConnectionString() As String
         Get
             Try
-                Return CStr(DatabaseFunctions.CreateSQLDBConnection(lstServers.Text, lstDatabases.Text, txtUserName.Text, txtPassword.Text))
+                Return DatabaseFunctions.CreateSQLDBConnection(lstServers.Text, lstDatabases.Text, txtUserName.Text, txtPassword.Text)
             Catch ex As Exception
                 Throw New BCException("Failure in ConnectionString property.", ex)
             End Try
@@ -81,11 +81,11 @@ Public Class CompanySQLDatabaseControl
         End Try
     End Function
     Private Sub PopulateServers()
-        Dim SQLServer As SQLDMO.Application
+        Dim SQLDMOApplication As SQLDMO.Application
         Try
             Try
-                SQLServer = New SQLDMO.Application
-                Dim SQLServers As SQLDMO.NameList = SQLServer.ListAvailableSQLServers()
+                SQLDMOApplication = New SQLDMO.Application
+                Dim SQLServers As SQLDMO.NameList = SQLDMOApplication.ListAvailableSQLServers()
                 Dim ix As Integer
                 lstServers.Items.Clear()
                 ' SQL-DMO collections start at 1.
@@ -102,7 +102,7 @@ Public Class CompanySQLDatabaseControl
         Catch ex As Exception
             Throw New BCException("Failure populating servers.", ex)
         Finally
-            SQLServer = Nothing
+            SQLDMOApplication = Nothing
         End Try
     End Sub
 
@@ -110,7 +110,6 @@ Public Class CompanySQLDatabaseControl
         Try
             lstDatabases.Items.Clear()
             If lstServers.Items.Contains(lstServers.Text) Then
-                Dim SQLServers As New SQLDMO.Application
                 Dim Connected As Boolean
                 Dim Server As New SQLDMO.SQLServer
                 ' A blank user name and password switch to Windows authentication.
@@ -134,7 +133,6 @@ Public Class CompanySQLDatabaseControl
                     ' Selects the company's saved database again once the list has been refilled.
                     lstDatabases.Text = DatabaseFunctions.GetDatabase(Company.ConnectionString)
                 End If
-                SQLServers = Nothing
             End If
         Catch ex As Exception
             Throw New BCException("Failure populating databases.", ex)

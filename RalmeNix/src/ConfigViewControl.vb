@@ -91,7 +91,6 @@ Public Class ConfigViewControl
         Dim Connection As OleDbConnection = Nothing
         Dim Command As OleDbCommand = Nothing
         Dim Reader As OleDbDataReader = Nothing
-        Dim Company As RalmeNix.Documents.Configuration.CompanyContainer
 
         Try
             'Open Util

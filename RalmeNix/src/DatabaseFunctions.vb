@@ -33,7 +33,7 @@ Public Class DatabaseFunctions
     ''' <summary>
     ''' Timeout=5 caps the wait for the server at five seconds.
     ''' </summary>
-    Public Shared Function CreateSQLDBConnection(ByVal Server As String, ByVal Database As String, ByVal UserName As String, ByVal Password As String) As Object
+    Public Shared Function CreateSQLDBConnection(ByVal Server As String, ByVal Database As String, ByVal UserName As String, ByVal Password As String) As String
         Return "Data Source=" & Server & ";Initial Catalog=" & Database & ";User ID=" & UserName & ";Password=" & Password & ";Timeout=5;"
     End Function
     Public Shared Sub TestSQLDBConnection(ByVal ConnectionString As String)
@@ -171,7 +171,7 @@ Public Class DatabaseFunctions
         If str.Length = 0 Then Return String.Empty
 
         str = New String(StrReverse(str).ToCharArray)
-        Dim keyidx As Integer = 31 + (CRCCCIT(keystr) Mod 224)
+        Dim keyidx As Integer = 31 + (CRCCCITT(keystr) Mod 224)
         Dim i As Integer
         For i = 0 To str.Length - 1
             tmpint = Asc(str.Chars(i))
@@ -191,7 +191,7 @@ Public Class DatabaseFunctions
     ''' CRC-16/CCITT with start value 0xFFFF and polynomial 0x1021, most significant bit first.
     ''' The final mask drops bits shifted above 16.
     ''' </summary>
-    Private Shared Function CRCCCIT(ByVal value As String) As Integer
+    Private Shared Function CRCCCITT(ByVal value As String) As Integer
         Dim tmpNum As Byte
         Dim CRC As Integer = &HFFFF
         Dim i As Integer

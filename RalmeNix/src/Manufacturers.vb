@@ -27,15 +27,15 @@ Public Class Manufacturers
                 End If
                 lstManufacturers.Items.Add(Manufacturer.ID)
             Next
-            Dim lngListIndex As Integer
+            Dim ListIndex As Integer
             ' Selection tries Mfg's ID first, then "Default", then the first entry.
-            lngListIndex = lstManufacturers.FindStringExact(Mfg.ID)
-            If lngListIndex <> -1 Then
-                lstManufacturers.SelectedIndex = lngListIndex
+            ListIndex = lstManufacturers.FindStringExact(Mfg.ID)
+            If ListIndex <> -1 Then
+                lstManufacturers.SelectedIndex = ListIndex
             Else
-                lngListIndex = lstManufacturers.FindStringExact("Default")
-                If lngListIndex <> -1 Then
-                    lstManufacturers.SelectedIndex = lngListIndex
+                ListIndex = lstManufacturers.FindStringExact("Default")
+                If ListIndex <> -1 Then
+                    lstManufacturers.SelectedIndex = ListIndex
                 Else
                     lstManufacturers.SelectedIndex = 0
                 End If

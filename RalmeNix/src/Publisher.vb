@@ -14,12 +14,10 @@ Public Class Publisher
     ''' fails. Then ApplicationException escapes instead.
     ''' </summary>
     Public Shared Sub Publish(ByVal exception As BCException)
-        Dim InnerException As System.Exception
         Dim ApplicationName As String
         Dim objService As NotificationService.ExceptionNotificationService
         Dim objStream As MemoryStream
         Dim objFormatter As System.Runtime.Serialization.IFormatter
-        Dim objProperties As System.Collections.Specialized.NameValueCollection
         Dim objData As Byte()
         Dim objString As String
 
@@ -43,7 +41,6 @@ Public Class Publisher
             ' Revision and manufacturer identifier are sent as empty strings.
             objService.Notify(ApplicationName, "", "", objString)
         Catch ex As System.Exception
-            InnerException = ex
             ' Any failure, from serializing or sending, is handled by writing the report
             ' locally.
             WriteToFile(exception)
@@ -51,7 +48,6 @@ Public Class Publisher
             objService = Nothing
             objStream = Nothing
             objFormatter = Nothing
-            objProperties = Nothing
         End Try
 
         Throw exception

@@ -17,7 +17,7 @@ Public Class SystemDatabaseControl
     Public ReadOnly Property ConnectionString() As String
         Get
             Try
-                Return CStr(DatabaseFunctions.CreateSQLDBConnection(txtServer.Text, txtDatabase.Text, txtUserName.Text, txtPassword.Text))
+                Return DatabaseFunctions.CreateSQLDBConnection(txtServer.Text, txtDatabase.Text, txtUserName.Text, txtPassword.Text)
             Catch ex As Exception
                 Throw New BCException("Failure in ConnectionString property.", ex)
             End Try

@@ -230,8 +230,8 @@ Public Class frmWizard
             ' Major.minor only. For example, runtime 4.0.30319 gives "4.0".
             Me.Configuration.FrameworkVersion = Environment.Version.Major.ToString & "." & Environment.Version.Minor.ToString
             ' Ports 80 and 443 are saved and sent to the service as an empty string.
-            Dim isBasicAuth As Boolean = (Me.Configuration.Port = "80" OrElse Me.Configuration.Port = "443")
-            If isBasicAuth Then
+            Dim isDefaultPort As Boolean = (Me.Configuration.Port = "80" OrElse Me.Configuration.Port = "443")
+            If isDefaultPort Then
                 Me.Configuration.Port = ""
             End If
             Me.Configuration.GatewayVersion = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.Major.ToString _
@@ -281,18 +281,18 @@ Public Class frmWizard
     ''' Failures are wrapped in a BCException.
     ''' </summary>
     Private Function UpdateMfgs(ByVal Configuration As Documents.Configuration.Gateway, ByVal SiteID As String, ByVal PELNOTORVersion As String) As String
-        Dim wsm2m As PELNOTORGatewaySetup.PELNOTORGatewaySetup
+        Dim GatewaySetup As PELNOTORGatewaySetup.PELNOTORGatewaySetup
         Try
-            wsm2m = New PELNOTORGatewaySetup.PELNOTORGatewaySetup
-            wsm2m.Url = Me.GatewayServiceURL
-            wsm2m.HeaderValue = Me.HeaderGatewaySetup
-            Return wsm2m.MFGUpdate(SiteID, PELNOTORVersion, _
+            GatewaySetup = New PELNOTORGatewaySetup.PELNOTORGatewaySetup
+            GatewaySetup.Url = Me.GatewayServiceURL
+            GatewaySetup.HeaderValue = Me.HeaderGatewaySetup
+            Return GatewaySetup.MFGUpdate(SiteID, PELNOTORVersion, _
                                    Configuration.FrameworkVersion, Configuration.GatewayVersion, _
                                    Configuration.Port, Configuration.VirtualDirectory, CBool(Configuration.IsSecure))
         Catch ex As Exception
             Throw New BCException("Failure updating mfg. from wizard.", ex)
         Finally
-            wsm2m = Nothing
+            GatewaySetup = Nothing
         End Try
     End Function
 

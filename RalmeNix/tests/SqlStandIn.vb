@@ -25,7 +25,7 @@ Public Class SqlStandIn
     End Property
 
     Public Function Connection(ByVal Database As String, Optional ByVal Password As String = "Alpha") As String
-        Return CStr(DatabaseFunctions.CreateSQLDBConnection(Address, Database, "Admin", Password))
+        Return DatabaseFunctions.CreateSQLDBConnection(Address, Database, "Admin", Password)
     End Function
 
     ''' <summary>
